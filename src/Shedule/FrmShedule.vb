@@ -29,11 +29,10 @@ Public Class FrmShedule
         If System.IO.Directory.Exists(savef) Then
             For Each subdir In IO.Directory.GetDirectories(savef)
                 Dim s() As String, date_y, date_m, date_d As String
-                s = Split(subdir, "\")
                 ' Folder names are year-month-day with no zero padding, as built in save, e.g. a 7
                 ' March folder ends in -3-7. Splitting on "-" must give at least three parts or
                 ' the indexes below fail.
-                s = Split(s(UBound(s)), "-")
+                s = Split(IO.Path.GetFileName(subdir), "-")
                 date_y = s(0)
                 date_m = s(1)
                 date_d = s(2)
@@ -181,8 +180,8 @@ Public Class FrmShedule
     Private Sub NewTimeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewTimeToolStripMenuItem.Click
         Dim addevenform As New AddEvent
         addevenform._Title.Text = Month.SelectionStart.DayOfWeek.ToString & " " & Month.SelectionStart.Month & "/" & Month.SelectionStart.Day & "(MM/DD)"
-        Month.AddBoldedDate(Month.SelectionStart.Date)
         If addevenform.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Month.AddBoldedDate(Month.SelectionStart.Date)
             If addevenform._R_OneTime.Checked Then
                 Dim d As Date = Month.SelectionStart
                 Month.UpdateBoldedDates()
@@ -573,7 +572,7 @@ Public Class FrmShedule
                 If f._R_Run_Popup.Checked Then evact = EVaction.action.run_popup
                 If f._R_Popup.Checked Then evact = EVaction.action.popup
                 Dim evdate As New Date(Month.SelectionStart.Year, Month.SelectionStart.Month, Month.SelectionStart.Day, f._Time.Value.Hour, f._Time.Value.Minute, 0)
-                Dim evact_time = f._Time.Value.Hour & ":" & f._Time.Value.Minute
+                Dim evact_time = f._Time.Value.ToString("HH:mm")
                 Dim evnew As EVaction = New EVaction(evact, f._Desctiption.Text, evact_time, f._Exec.Text)
                 ' The old entry is removed by its listed time before the new one is added, so a
                 ' change of time moves the event and does not copy it.
@@ -647,10 +646,13 @@ Public Class FrmShedule
                 End Select
                 ' After firing, the event is taken out of today's entry, and ref_l then saves, so
                 ' a fired event is not loaded again on the next start.
+                ' The fired minute is t, since Now may have moved on while a dialog was open.
                 Dim d As New Date(Now.Year, Now.Month, Now.Day)
-                Month.RemoveBoldedDate(d)
-                Month.UpdateBoldedDates()
-                C_EV(d).remove(CType(Now.Hour, String), CType(Now.Minute, String))
+                C_EV(d).remove(Split(t, ":")(0), Split(t, ":")(1))
+                If C_EV(d).ev_Time.Count = 0 Then
+                    Month.RemoveBoldedDate(d)
+                    Month.UpdateBoldedDates()
+                End If
                 ref_l()
             End If
         End If
