@@ -137,9 +137,10 @@ Public Class FrmShedule
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' When started with /startup, the window begins hidden in the tray.
+        ' When started with /startup, the window begins hidden in the tray. The hide is posted,
+        ' because the Show that raised Load makes the window visible again once Load returns.
         If Command() = "/startup" Then
-            Me.Visible = False
+            BeginInvoke(New MethodInvoker(AddressOf Hide))
         End If
         PositionForm(Me)
         F1 = Me
