@@ -8,14 +8,14 @@
 Public Class JobTests
     Implements IDisposable
 
-    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "shedule-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "shedule-" & Guid.NewGuid().ToString("N"))).FullName
     Private ReadOnly forms As New List(Of Form)
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f In forms
             f.Dispose()
         Next
-        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Directory.Delete(dir, True)
     End Sub
 
     Private Function NewForm(Optional ByVal save As String = "save") As FrmShedule
@@ -46,10 +46,19 @@ Public Class JobTests
     Public Sub S2_NewEventIsListedBoldedAndSaved_AnnulerAddsNothing()
         Dim f As FrmShedule = NewForm()
         Dim d As Date = Today.AddDays(2)
-        AddOneTime(f, d, 9, 5, "call")
+        Dim tool As String = Path.Combine(dir, "tool.sh")
+        File.WriteAllText(tool, "")
+        AddOneTime(f, d, 9, 5, "call", Sub(a)
+                                           a._R_Run.Checked = True
+                                           WhenOpen(Function(o) o.Text = "File to run when event's raised", Sub(o)
+                                                                                                             o.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = tool
+                                                                                                             Press(o, "Open")
+                                                                                                         End Sub)
+                                           a.Button1.PerformClick()
+                                       End Sub)
         Assert.Equal("09:05", f.ListView1.Items(0).Text)
         Assert.Contains(d, f.Month.BoldedDates)
-        Assert.Equal("09:05" & vbCrLf & "4" & vbCrLf & "call" & vbCrLf, File.ReadAllText(FileOf(d, "09-05")))
+        Assert.Equal("09:05" & vbCrLf & "0" & vbCrLf & "call" & vbCrLf & tool, File.ReadAllText(FileOf(d, "09-05")))
 
         f.Month.SelectionStart = d.AddDays(1)
         FillAddEvent(Sub(a) a.Cancel_Button.PerformClick())
@@ -170,7 +179,6 @@ Public Class JobTests
         Environment.SetEnvironmentVariable("PATH", stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
         Dim log As String = Path.Combine(dir, "shutdown.log")
         Environment.SetEnvironmentVariable("SHUTDOWN_LOG", log)
-        Directory.CreateDirectory(dir)
         Dim script As String = Path.Combine(dir, "run.sh")
         File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ran > """ & Path.Combine(dir, "ran") & """" & vbLf)
         Process.Start("chmod", "+x " & script).WaitForExit()
@@ -179,13 +187,10 @@ Public Class JobTests
         Dim f As FrmShedule = NewForm("run")
         Dim other As Integer = (Now.Minute + 30) Mod 60
         AddOneTime(f, Today, Now.Hour, other, "stays")
-        FillAddEvent(Sub(a)
-                         a._Time.Value = Now
-                         a._R_Run.Checked = True
-                         a._Exec.Text = script
-                         a.OK_Button.PerformClick()
-                     End Sub)
-        f.NewTimeToolStripMenuItem.PerformClick()
+        AddOneTime(f, Today, Now.Hour, Now.Minute, "run", Sub(a)
+                                                              a._R_Run.Checked = True
+                                                              a._Exec.Text = script
+                                                          End Sub)
         PumpUntil(Function() File.Exists(Path.Combine(dir, "ran")))
         PumpUntil(Function() f.ListView1.Items.Count = 1)
         Assert.True(File.Exists(FileOf(Today, Format(Now.Hour, "00") & "-" & Format(other, "00"), "run")))
