@@ -701,6 +701,7 @@ Public Class FrmShedule
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         ' Application.Exit raises FormClosing with a reason other than UserClosing, so the hide
         ' check above lets it through.
+        NotifyIcon1.Visible = False
         Application.Exit()
     End Sub
 

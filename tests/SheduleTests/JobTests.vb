@@ -220,6 +220,7 @@ Public Class JobTests
         f.ExitToolStripMenuItem.PerformClick()
         Application.DoEvents()
         Assert.DoesNotContain(f, Application.OpenForms.Cast(Of Form))
+        Assert.False(f.NotifyIcon1.Visible)
     End Sub
 
     ''' <summary>Adds a popup event (or what fill sets) through "New Event" and the dialog.</summary>
