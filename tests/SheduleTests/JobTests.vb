@@ -50,9 +50,16 @@ Public Class JobTests
         File.WriteAllText(tool, "")
         AddOneTime(f, d, 9, 5, "call", Sub(a)
                                            a._R_Run.Checked = True
+                                           ' Mono's dialog opens in the folder it showed last (kept in
+                                           ' ~/.mono/mwf_config). Once that folder is gone it shows ~/Desktop,
+                                           ' and where there is none it refuses "Open"; so the test first
+                                           ' goes to its own folder, as a user would.
                                            WhenOpen(Function(o) o.Text = "File to run when event's raised", Sub(o)
-                                                                                                             o.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = tool
-                                                                                                             Press(o, "Open")
+                                                                                                             Dim name As ComboBox = o.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                                                                                             For Each typed In {dir, tool}
+                                                                                                                 name.Text = typed
+                                                                                                                 Press(o, "Open")
+                                                                                                             Next
                                                                                                          End Sub)
                                            a.Button1.PerformClick()
                                        End Sub)
