@@ -561,6 +561,7 @@ Public Class FrmShedule
                     f._R_Popup.Checked = True
                 Case EVaction.action.run_popup
                     f._R_Run_Popup.Checked = True
+                    f._Exec.Text = it.Exec
             End Select
             f._Title.Text = Month.SelectionStart.DayOfWeek.ToString & " " & Month.SelectionStart.Month & "/" & Month.SelectionStart.Day & "(MM/DD)"
             If f.ShowDialog() = Windows.Forms.DialogResult.OK Then

@@ -32,7 +32,7 @@ Public Class EVitem
     End Property
 
     Function contains(ByVal Hour As String, ByVal Min As String)
-        Return ev_Time.Contains(Hour & ":" & Min)
+        Return Not item(Hour, Min) Is Nothing
     End Function
 
     ''' <summary>

@@ -8,6 +8,7 @@ Public Class EvTests
         Assert.True(store.item(New Date(2030, 5, 3)).ev_Time.Contains("07:05"))
         Assert.True(store.contains(2030, 5, 3, 7, 5))
         Assert.Same(act, store.getAct(2030, 5, 3, "7", "5"))
+        Assert.True(store(New Date(2030, 5, 3)).contains("7", "5"))
         Assert.False(store.contains(2030, 5, 3, 7, 6))
         Assert.False(store.contains(2030, 5, 4, 7, 5))
     End Sub

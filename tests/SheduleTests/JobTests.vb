@@ -112,6 +112,15 @@ Public Class JobTests
         Assert.Equal({"09:05"}, f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Assert.True(File.Exists(FileOf(d, "09-05")))
         Assert.False(File.Exists(FileOf(d, "08-00")))
+
+        AddOneTime(f, d, 10, 0, "tea", Sub(a)
+                                           a._R_Run_Popup.Checked = True
+                                           a._Exec.Text = "/bin/true"
+                                       End Sub)
+        f.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "10:00").Selected = True
+        FillAddEvent(Sub(a) a.OK_Button.PerformClick())
+        f.EditToolStripMenuItem.PerformClick()
+        Assert.Equal("10:00" & vbCrLf & "3" & vbCrLf & "tea" & vbCrLf & "/bin/true", File.ReadAllText(FileOf(d, "10-00")))
     End Sub
 
     <Fact>
