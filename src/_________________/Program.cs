@@ -339,6 +339,8 @@ namespace Проект_Библиотека
                 Console.SetCursorPosition(x, y + i);
                 Console.WriteLine(menu[i]);
             }
+            // An empty list has no item to highlight.
+            if (menu.Length == 0) return;
             // The background is reset to black after the active item so that later output is drawn
             // unhighlighted.
             Console.BackgroundColor = ConsoleColor.DarkBlue;
@@ -648,6 +650,7 @@ namespace Проект_Библиотека
                             Console.WriteLine("--КНИГИ--");
                             FillFrame(3, 4, 105, 30);
                             active_element = SelectFor(4, 5, AllBooks); //перезапись выбраного элемента
+                            if (AllBooks.Length == 0) break;
 
                             //перезаписывает в новый массив без выбранного элемента
                             string[] NArr = new string[AllBooks.Length - 1];
@@ -687,6 +690,7 @@ namespace Проект_Библиотека
                                 Console.WriteLine("--КНИГИ--");
                                 FillFrame(3, 4, 105, 30);
                                 int activeBook = SelectFor(4, 5, AllBooks); //Выбор книги для редактирования
+                                if (AllBooks.Length == 0) break;
 
                                 //Окно редактирования элемента списка 
                                 while (radactor)
@@ -764,10 +768,11 @@ namespace Проект_Библиотека
                                                 break;
                                             }
                                     }
-                                    // The line is rebuilt after every pass, including the exit
-                                    // pass, so AllBooks always holds the latest edits. Reloading
-                                    // from the file replaces this array.
+                                    // The line is rebuilt and the file rewritten after every
+                                    // pass, including the exit pass, so AllBooks and the file
+                                    // always hold the latest edits.
                                     AllBooks[activeBook] = String.Join(",", menuBook); //Разделяет элементы массива запятой для строки: "элемент {1},...,элемент {i}".
+                                    File.WriteAllLines(linkForAllbooks, AllBooks);
                                 }
                                 break;
                             }
@@ -867,6 +872,7 @@ namespace Проект_Библиотека
                             // The index refers to BooksInLibrary as it was loaded. It stays valid
                             // only as long as that array is not reloaded from a changed file.
                             int choice = SelectFor(4, 5, BooksInLibrary);
+                            if (BooksInLibrary.Length == 0) break;
 
                             //Запись данных о выдаче книги пользователю
                             string link = @"..\..\..\Файлы для библиотеки\книги\пользователи\.txt";
@@ -992,6 +998,7 @@ namespace Проект_Библиотека
                             // afterwards.
                             FillFrame(3, 4, 105, 30);
                             int choice = SelectFor(5, 6, UsersBooksOut);
+                            if (UsersBooksOut.Length == 0) break;
 
                             //добавление книги в библиотеку
                             string[] NewBooksInLibrary = new string[BooksInLibrary.Length + 1];
@@ -1073,6 +1080,7 @@ namespace Проект_Библиотека
                             FillFrame(3, 4, 88, 28);
                             // The picked index refers to UserLibrary, which was read just above.
                             active_element = SelectFor(4, 5, UserLibrary);
+                            if (UserLibrary.Length == 0) break;
 
                             //перезаписывает в новый массив без выбранного элемента
                             string[] NewWrite = new string[UserLibrary.Length - 1];
@@ -1148,7 +1156,7 @@ namespace Проект_Библиотека
                                     Console.WriteLine("Ошибка. Такого пользователя не существует...");
                                     Console.SetCursorPosition(4, 11);
                                     Console.WriteLine("Нажмите любую клавишу...");
-                                    Console.ReadLine();
+                                    Console.ReadKey();
                                     break;
                                 }
                                 else
@@ -1298,7 +1306,7 @@ namespace Проект_Библиотека
                         Console.WriteLine("Ошибка. Логина не существует. ");
                         Console.SetCursorPosition(2, 11);
                         Console.Write("Нажмите любую клавишу...");
-                        Console.ReadLine();
+                        Console.ReadKey();
                         Console.Clear();
                         continue;
                     }

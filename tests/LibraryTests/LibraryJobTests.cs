@@ -18,6 +18,7 @@ public class LibraryJobTests : IDisposable
     const string B4 = "Михаил Булгаков, Мастер и Маргарита, АСТ, 2019, Роман, 480";
     const string B5 = "Антон Чехов, Рассказы, Эксмо, 2017, Рассказы, 384";
     const string B6 = "Николай Гоголь, Мёртвые души, Азбука, 2014, Поэма, 352";
+    const string Edited = "Лев Толстой, Анна Каренина, Эксмо, 2015, Роман, 1300";
 
     readonly string root = Path.Combine(Path.GetTempPath(), "library-" + Guid.NewGuid().ToString("N"));
     readonly string books, readers;
@@ -123,6 +124,7 @@ public class LibraryJobTests : IDisposable
         Expect("Выход");
         Send(Up + Enter);
         Expect("Добавить книгу");
+        Lines(Path.Combine(books, "Все книги.txt"), Edited, B2, B3, B4, B5, B6);
         Send(Down + Enter);
         Expect("--Количество страниц--");
         Send("Иван Тургенев" + Enter + "Отцы и дети" + Enter + "Азбука" + Enter + "2020" + Enter + "Роман" + Enter + "288" + Enter);
@@ -130,8 +132,7 @@ public class LibraryJobTests : IDisposable
         Send(Down + Down + Enter);
         Expect("--КНИГИ--");
         Send(Down + Enter);
-        Lines(Path.Combine(books, "Все книги.txt"), "Лев Толстой, Анна Каренина, Эксмо, 2015, Роман, 1300", B3, B4, B5, B6,
-            "Иван Тургенев, Отцы и дети, Азбука, 2020, Роман, 288");
+        Lines(Path.Combine(books, "Все книги.txt"), Edited, B3, B4, B5, B6, "Иван Тургенев, Отцы и дети, Азбука, 2020, Роман, 288");
     }
 
     [Fact]
@@ -148,6 +149,22 @@ public class LibraryJobTests : IDisposable
         Lines(Path.Combine(books, "Книги на руках.txt"), B2, B4, B1);
         Lines(Path.Combine(books, "Книги на хранении.txt"), B3, B5, B6);
 
+        TakeBackForPetrova();
+        Lines(Path.Combine(readers, "Петрова Анна.txt"));
+        Lines(Path.Combine(books, "Книги на руках.txt"), B2, B1);
+        Lines(Path.Combine(books, "Книги на хранении.txt"), B3, B5, B6, B4);
+
+        // Петрова Анна's file is empty now: taking back a book for her shows an empty list.
+        TakeBackForPetrova();
+        Expect("Приём книг");
+        Lines(Path.Combine(books, "Книги на руках.txt"), B2);
+        Lines(Path.Combine(books, "Книги на хранении.txt"), B3, B5, B6, B4, B1);
+    }
+
+    /// <summary>"Приём книг": the second reader, the second book on loan, then the first line of her
+    /// own list.</summary>
+    void TakeBackForPetrova()
+    {
         Expect("Приём книг");
         Send(Down + Down + Down + Down + Enter);
         Expect("-ПОЛЬЗОВАТЕЛИ-");
@@ -156,9 +173,6 @@ public class LibraryJobTests : IDisposable
         Send(Down + Enter);
         Expect("--Выберете книгу для удаления--");
         Send(Enter);
-        Lines(Path.Combine(readers, "Петрова Анна.txt"));
-        Lines(Path.Combine(books, "Книги на руках.txt"), B2, B1);
-        Lines(Path.Combine(books, "Книги на хранении.txt"), B3, B5, B6, B4);
     }
 
     [Fact]
