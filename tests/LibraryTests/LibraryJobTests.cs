@@ -28,7 +28,7 @@ public class LibraryJobTests : IDisposable
 
     public LibraryJobTests()
     {
-        string shipped = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "_________________", "Файлы для библиотеки"));
+        string shipped = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "Проект_Библиотека", "Файлы для библиотеки"));
         foreach (string file in Directory.GetFiles(shipped, "*", SearchOption.AllDirectories))
         {
             string copy = Path.Combine(root, "Файлы для библиотеки", file.Substring(shipped.Length + 1));
