@@ -54,13 +54,13 @@ Public Class FrmShedule
                     End If
                     Dim act As EVaction.action
                     act = CInt(ss(1))
-                    Dim desc As Object = ss(2)
+                    Dim desc As String = ss(2)
                     Dim exe As String = ""
                     If UBound(ss) = 3 Then
                         exe = ss(3)
                     End If
                     Dim tmp_d As New Date(d.Year, d.Month, d.Day, CInt(st_h), CInt(st_m), 0)
-                    C_EV.add(tmp_d, New EVaction(act, CStr(desc), st_h & ":" & st_m, exe))
+                    C_EV.add(tmp_d, New EVaction(act, desc, st_h & ":" & st_m, exe))
                     ' A date is bolded once for each file it holds. A date folder with no .shd
                     ' files stays unbolded, so the next save drops it.
                     Month.AddBoldedDate(d)
@@ -539,7 +539,7 @@ Public Class FrmShedule
     Private Sub ListView1_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDoubleClick
         If ListView1.SelectedItems.Count > 0 Then
             Dim litem As ListViewItem = ListView1.SelectedItems(0)
-            Dim s As String = litem.Text, des As String = litem.SubItems(1).Text
+            Dim s As String = litem.Text
             Dim h() As String = Split(s, ":")
             Dim item As EVitem = C_EV(Month.SelectionStart)
             ' The list text "HH:mm" is split into hour and minute, and these strings are the key
@@ -589,7 +589,7 @@ Public Class FrmShedule
     Private Sub RemoveEventToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveEventToolStripMenuItem.Click
         If ListView1.SelectedItems.Count > 0 Then
             Dim litem As ListViewItem = ListView1.SelectedItems(0)
-            Dim s As String = litem.Text, des As String = litem.SubItems(1).Text
+            Dim s As String = litem.Text
             Dim h() As String = Split(s, ":")
             Dim item As EVitem = C_EV(Month.SelectionStart)
             item.remove(h(0), h(1))
@@ -624,7 +624,6 @@ Public Class FrmShedule
                         ' With /l, shutdown.exe logs the current user off at once, with no delay.
                         Process.Start("Shutdown", "/l")
                     Case EVaction.action.run
-                        Dim prc As New Process
                         last = t
                         C_EV.ExecuteFile(evt.Exec)
                     Case EVaction.action.shutdown
@@ -636,11 +635,7 @@ Public Class FrmShedule
                         frmAbord.ShowDialog()
                     Case EVaction.action.run_popup
                         last = t
-                        Dim prc As New Process
                         C_EV.ExecuteFile(evt.Exec)
-                        For i = 0 To 50
-                            Dim it As Object = i
-                        Next
                         MsgBox(evt.Desctiption, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, CType(Now.DayOfWeek, String) & " " & CType(Now.Day, String) & "/" & CType(Now.Month, String) & "(D/M)")
                     Case EVaction.action.popup
                         last = t

@@ -534,9 +534,7 @@ namespace Проект_Библиотека
             FillFrame(57, 9, widht - 3, 3);
             Console.SetCursorPosition(58, 10);
             // The new text fully replaces the field. An empty entry stores an empty field.
-            string newElenemt = PartsOfBookInfo();
-
-            return newElenemt;
+            return PartsOfBookInfo();
         }
 
         /// <summary>
