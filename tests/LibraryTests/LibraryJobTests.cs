@@ -6,7 +6,7 @@ using System.Threading;
 using Xunit;
 
 /// <summary>
-/// One test a job, L1 to L4: the built program runs in a pseudo-terminal from a folder three
+/// One test a job: the built program runs in a pseudo-terminal from a folder three
 /// levels below a copy of the shipped data, and the keys a user types go to it.
 /// </summary>
 public class LibraryJobTests : IDisposable
@@ -95,7 +95,7 @@ public class LibraryJobTests : IDisposable
     }
 
     [Fact]
-    public void L1_WrongLoginIsRefusedAndARightOneOpensItsMenu()
+    public void WrongLoginIsRefusedAndARightOneOpensItsMenu()
     {
         Send("Гость" + Enter);
         Expect("Ошибка. Логина не существует.");
@@ -106,7 +106,7 @@ public class LibraryJobTests : IDisposable
     }
 
     [Fact]
-    public void L2_DirectorAsksThePasswordAgainThenEditsAddsAndDeletesBooks()
+    public void DirectorAsksThePasswordAgainThenEditsAddsAndDeletesBooks()
     {
         Send("Директор" + Enter);
         Expect("-Введите пароль-");
@@ -136,7 +136,7 @@ public class LibraryJobTests : IDisposable
     }
 
     [Fact]
-    public void L3_LibrarianLendsABookAndTakesOneBack()
+    public void LibrarianLendsABookAndTakesOneBack()
     {
         Send("Библиотекарь" + Enter);
         Expect("Выдача книг");
@@ -176,7 +176,7 @@ public class LibraryJobTests : IDisposable
     }
 
     [Fact]
-    public void L4_ReaderSeesTheirBooksAndAnUnknownOrEscapingNameIsRefused()
+    public void ReaderSeesTheirBooksAndAnUnknownOrEscapingNameIsRefused()
     {
         Send("Пользователь" + Enter);
         Expect("Мои книги");

@@ -1,7 +1,7 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' One test a job, S1 to S9, through the forms as the program joins them. Each form saves to a
+''' One test a job, through the forms as the program joins them. Each form saves to a
 ''' folder of its own under the temp folder, and its events lie in the future unless the test
 ''' wants the timer to fire them.
 ''' </summary>
@@ -31,7 +31,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub S1_StartListsAndBoldsTheEventsThatAnotherFormSaved()
+    Public Sub StartListsAndBoldsTheEventsThatAnotherFormSaved()
         Dim d As Date = Today.AddDays(3)
         AddOneTime(NewForm(), d, 8, 15, "dentist")
         Dim f As FrmShedule = NewForm()
@@ -43,7 +43,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub S2_NewEventIsListedBoldedAndSaved_AnnulerAddsNothing()
+    Public Sub NewEventIsListedBoldedAndSaved_AnnulerAddsNothing()
         Dim f As FrmShedule = NewForm()
         Dim d As Date = Today.AddDays(2)
         Dim tool As String = Path.Combine(dir, "tool.sh")
@@ -76,7 +76,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub S3_RepeatEachWeekAddsAnEventOnEveryWeekUpToTheEnd()
+    Public Sub RepeatEachWeekAddsAnEventOnEveryWeekUpToTheEnd()
         Dim f As FrmShedule = NewForm()
         Dim d As Date = Today.AddDays(1)
         f.Month.SelectionStart = d
@@ -96,7 +96,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub S4_EditOpensFilledAndANewTimeMovesTheEvent()
+    Public Sub EditOpensFilledAndANewTimeMovesTheEvent()
         Dim f As FrmShedule = NewForm()
         Dim d As Date = Today.AddDays(4)
         AddOneTime(f, d, 8, 0, "walk")
@@ -124,7 +124,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub S5_RemoveTakesTheEventOffListAndDiskAndUnboldsAnEmptyDate()
+    Public Sub RemoveTakesTheEventOffListAndDiskAndUnboldsAnEmptyDate()
         Dim f As FrmShedule = NewForm()
         Dim d As Date = Today.AddDays(5)
         AddOneTime(f, d, 8, 0, "a")
@@ -142,7 +142,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub S6_DeleteAllRemovesTheDateOnYesAndKeepsItOnNo()
+    Public Sub DeleteAllRemovesTheDateOnYesAndKeepsItOnNo()
         Dim f As FrmShedule = NewForm()
         Dim d As Date = Today.AddDays(6)
         AddOneTime(f, d, 8, 0, "a")
@@ -158,7 +158,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub S7_MassViewListsChecksDeletesAndGoesToTheSelectedDate()
+    Public Sub MassViewListsChecksDeletesAndGoesToTheSelectedDate()
         Dim f As FrmShedule = NewForm()
         Dim soon As Date = Today.AddDays(1), later As Date = Today.AddDays(20)
         AddOneTime(f, soon, 8, 0, "soon")
@@ -190,7 +190,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub S8_DueEventsFireAndTheRestOfTheDayStaysSaved()
+    Public Sub DueEventsFireAndTheRestOfTheDayStaysSaved()
         Dim stubs As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs"))
         Environment.SetEnvironmentVariable("PATH", stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
         Dim log As String = Path.Combine(dir, "shutdown.log")
@@ -224,7 +224,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub S9_CloseHidesShowHideTogglesAndExitEnds()
+    Public Sub CloseHidesShowHideTogglesAndExitEnds()
         Dim f As FrmShedule = NewForm()
         f.Close()
         Assert.False(f.Visible)
